@@ -1,0 +1,85 @@
+Namespace Record.Rec003002
+    ''' <summary>
+    ''' Quoted output row with 38 columns in declaration order. Rec004002.SrcData reads them back by
+    ''' the same index, so 社員番号 and 所属コード must stay at indices 10 and 11.
+    ''' </summary>
+    Public Class DstData
+
+        Public 振込種類 As String
+
+        Public 取引先金融機関コード As String
+
+        Public 取引先店舗コード As String
+
+        Public 取引先預金種別コード As String
+
+        Public 取引先口座番号 As String
+
+        Public 取引先登録名 As String
+
+        Public 振込先金融機関名_漢字 As String
+
+        Public 振込先支店名_漢字 As String
+
+        Public 受取人名_カナ As String
+
+        Public EDI情報区分 As String
+
+        Public 社員番号 As String
+
+        Public 所属コード As String
+
+        Public 予備領域 As String
+
+        Public 登録日 As String
+
+        Public 更新日 As String
+
+        Public 予備領域1 As String
+
+        Public 登録支払金額 As String
+
+        Public 予備領域2 As String
+
+        Public グループID01 As String
+
+        Public グループID02 As String
+
+        Public グループID03 As String
+
+        Public グループID04 As String
+
+        Public グループID05 As String
+
+        Public グループID06 As String
+
+        Public グループID07 As String
+
+        Public グループID08 As String
+
+        Public グループID09 As String
+
+        Public グループID10 As String
+
+        Public グループID11 As String
+
+        Public グループID12 As String
+
+        Public グループID13 As String
+
+        Public グループID14 As String
+
+        Public グループID15 As String
+
+        Public グループID16 As String
+
+        Public グループID17 As String
+
+        Public グループID18 As String
+
+        Public グループID19 As String
+
+        Public グループID20 As String
+
+    End Class
+End Namespace
