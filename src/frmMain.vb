@@ -36,7 +36,9 @@ Public Class frmMain
     ''' empty.
     ''' </summary>
     Private mCboPatternItems As New List(Of CboPatternItem) _
-        From {New CboPatternItem(New Conv002001), _
+        From {New CboPatternItem(New Conv001001), _
+              New CboPatternItem(New Conv001002), _
+              New CboPatternItem(New Conv002001), _
               New CboPatternItem(New Conv002002), _
               New CboPatternItem(New Conv002003), _
               New CboPatternItem(New Conv003001), _
@@ -46,6 +48,7 @@ Public Class frmMain
               New CboPatternItem(New Conv004001), _
               New CboPatternItem(New Conv004002), _
               New CboPatternItem(New Conv004003), _
+              New CboPatternItem(New Conv005001), _
               New CboPatternItem(New Conv006001)}
 
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -19,6 +19,7 @@ Namespace Record
     ''' </summary>
     ''' <param name="s"></param>
     ''' <returns></returns>
+    <Extension()>
     Public Function LenB(ByVal s As String) As Integer
       ' Nothing and empty both count as 0 bytes, so the padding helpers treat Nothing as an empty
       ' value.
@@ -34,6 +35,7 @@ Namespace Record
     ''' <param name="s"></param>
     ''' <param name="len"></param>
     ''' <returns></returns>
+    <Extension()>
     Public Function LeftB(ByVal s As String, ByVal len As Integer) As String
       Return LeftB(s, len, " "c)
     End Function
@@ -45,6 +47,7 @@ Namespace Record
     ''' <param name="len"></param>
     ''' <param name="paddingChar"></param>
     ''' <returns></returns>
+    <Extension()>
     Public Function LeftB(ByVal s As String, ByVal len As Integer, ByVal paddingChar As Char) As String
       If s Is Nothing Then
         Return Nothing
@@ -85,6 +88,7 @@ Namespace Record
     ''' <param name="s"></param>
     ''' <param name="len"></param>
     ''' <returns></returns>
+    <Extension()>
     Public Function RightB(ByVal s As String, ByVal len As Integer) As String
       Return RightB(s, len, " "c)
     End Function
@@ -95,6 +99,7 @@ Namespace Record
     ''' <param name="s"></param>
     ''' <param name="len"></param>
     ''' <returns></returns>
+    <Extension()>
     Public Function RightB(ByVal s As String, ByVal len As Integer, ByVal paddingChar As Char) As String
       If s Is Nothing Then
         Return Nothing
@@ -113,6 +118,7 @@ Namespace Record
     ''' <param name="s"></param>
     ''' <param name="totalWidth"></param>
     ''' <returns></returns>
+    <Extension()>
     Public Function PadLeftB(ByVal s As String, ByVal totalWidth As Integer) As String
       Return PadLeftB(s, totalWidth, " "c)
     End Function
@@ -124,6 +130,7 @@ Namespace Record
     ''' <param name="totalWidth"></param>
     ''' <param name="paddingChar"></param>
     ''' <returns></returns>
+    <Extension()>
     Public Function PadLeftB(ByVal s As String, ByVal totalWidth As Integer, ByVal paddingChar As Char) As String
       ' An input wider than totalWidth is returned unchanged, not truncated. Nothing with a
       ' positive width becomes all padding. Each padding character is counted as one byte.
@@ -143,6 +150,7 @@ Namespace Record
     ''' <param name="s"></param>
     ''' <param name="totalWidth"></param>
     ''' <returns></returns>
+    <Extension()>
     Public Function PadRightB(ByVal s As String, ByVal totalWidth As Integer) As String
       Return PadRightB(s, totalWidth, " "c)
     End Function
@@ -154,6 +162,7 @@ Namespace Record
     ''' <param name="totalWidth"></param>
     ''' <param name="paddingChar"></param>
     ''' <returns></returns>
+    <Extension()>
     Public Function PadRightB(ByVal s As String, ByVal totalWidth As Integer, ByVal paddingChar As Char) As String
       Dim padSize As Integer = totalWidth - LenB(s)
       If padSize = 0 Then
@@ -170,6 +179,7 @@ Namespace Record
     ''' example, "1234567" at width 12 gives "  \1,234,567". Nothing or empty input gives all
     ''' spaces.
     ''' </summary>
+    <Extension()>
     Public Function ToKingaku(ByVal s As String, ByVal totalWidth As Integer) As String
       If String.IsNullOrEmpty(s) Then
         Return StrDup(totalWidth, " "c)
