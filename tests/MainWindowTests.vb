@@ -5,14 +5,31 @@ Imports Xunit
 Imports BrimeNix.Tests.Conversion
 
 ''' <summary>
-''' The main window as a user drives it: the pattern list, and 変換実行 with each message box
-''' answered OK.
+''' The main window as a user drives it: the pattern list, the about box, the file dialogs, dropped
+''' files, and 変換実行 with each message box answered OK.
 ''' </summary>
 Public Class MainWindowTests
 
     Private Shared Function Find(Of T As Control)(ByVal fm As Form, ByVal name As String) As T
         Return DirectCast(fm.Controls.Find(name, True)(0), T)
     End Function
+
+    ''' <summary>
+    ''' Runs an action of the main window and hands each window it opens to answer, which must
+    ''' close it.
+    ''' </summary>
+    Private Shared Sub Answering(ByVal fm As Form, ByVal answer As Action(Of Form), ByVal action As Action)
+        Using t As New Timer With {.Interval = 20}
+            AddHandler t.Tick,
+                Sub()
+                    For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot fm AndAlso x.Visible).ToList()
+                        answer(f)
+                    Next
+                End Sub
+            t.Start()
+            action()
+        End Using
+    End Sub
 
     ''' <summary>
     ''' Fills the window, presses 変換実行 and answers every message box with OK, returning the
@@ -23,17 +40,12 @@ Public Class MainWindowTests
         Find(Of ComboBox)(fm, "cboConvPattern").SelectedIndex = pattern
         Find(Of TextBox)(fm, "txtConvSrcPath").Text = src
         Find(Of TextBox)(fm, "txtConvDstPath").Text = dst
-        Using t As New Timer With {.Interval = 20}
-            AddHandler t.Tick,
-                Sub()
-                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot fm).ToList()
-                        shown.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
-                        box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                    Next
-                End Sub
-            t.Start()
-            Find(Of Button)(fm, "btnConvert").PerformClick()
-        End Using
+        Answering(fm,
+            Sub(box)
+                shown.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
+                box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+            End Sub,
+            AddressOf Find(Of Button)(fm, "btnConvert").PerformClick)
         Return shown
     End Function
 
@@ -70,22 +82,60 @@ Public Class MainWindowTests
     Public Sub AboutMenuOpensTheVersionDialogAndOkClosesIt()
         Using fm As New frmMain
             fm.Show()
-            Dim about As frmAboutBox = Nothing
             Dim texts As String() = Nothing
-            Using t As New Timer With {.Interval = 20}
-                AddHandler t.Tick,
-                    Sub()
-                        about = Application.OpenForms.OfType(Of frmAboutBox).FirstOrDefault()
-                        If about Is Nothing OrElse texts IsNot Nothing Then Return
-                        texts = {Find(Of Label)(about, "lblTitle").Text, Find(Of Label)(about, "lblVersion").Text}
-                        Find(Of Button)(about, "btnOK").PerformClick()
-                    End Sub
-                t.Start()
-                fm.MainMenuStrip.Items.OfType(Of ToolStripMenuItem).Single().DropDownItems(0).PerformClick()
-            End Using
+            Answering(fm,
+                Sub(about)
+                    texts = {Find(Of Label)(about, "lblTitle").Text, Find(Of Label)(about, "lblVersion").Text}
+                    Find(Of Button)(about, "btnOK").PerformClick()
+                End Sub,
+                AddressOf fm.MainMenuStrip.Items.OfType(Of ToolStripMenuItem).Single().DropDownItems(0).PerformClick)
             Assert.Equal(fm.Text, texts(0))
             Assert.StartsWith("バージョン 1.0.0", texts(1))
             Assert.Empty(Application.OpenForms.OfType(Of frmAboutBox))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BrowseButtonsFillThePathsFromTheFileDialogs()
+        Dim c As New Conversion("42,7,ﾀﾅｶ,1500")
+        Using fm As New frmMain
+            fm.Show()
+            For Each item In {("btnConvSrcSel", "txtConvSrcPath", c.SrcPath, "Open"), ("btnConvDstSel", "txtConvDstPath", c.DstPath, "Save")}
+                Answering(fm,
+                    Sub(dialog)
+                        ' Mono's file dialog: type the name into its file name box and accept.
+                        dialog.Controls.OfType(Of ComboBox).Single(Function(b) b.GetType() Is GetType(ComboBox) AndAlso b.DropDownStyle = ComboBoxStyle.DropDown).Text = item.Item3
+                        dialog.Controls.OfType(Of Button).Single(Function(b) b.Text = item.Item4).PerformClick()
+                    End Sub,
+                    AddressOf Find(Of Button)(fm, item.Item1).PerformClick)
+                Assert.Equal(item.Item3, Find(Of TextBox)(fm, item.Item2).Text)
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Drags files over a path box as the framework does: DragEnter sets the effect, and DragDrop
+    ''' follows only when the effect is not None.
+    ''' </summary>
+    Private Shared Function Drop(ByVal box As TextBox, ParamArray files() As String) As DragDropEffects
+        Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, files), 0, 0, 0, DragDropEffects.All, DragDropEffects.None)
+        Dim raise = Sub(name As String) GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {e})
+        raise("OnDragEnter")
+        If e.Effect <> DragDropEffects.None Then raise("OnDragDrop")
+        Return e.Effect
+    End Function
+
+    <Fact>
+    Public Sub DroppingOneFileFillsThePathBox()
+        Using fm As New frmMain
+            fm.Show()
+            For Each name In {"txtConvSrcPath", "txtConvDstPath"}
+                Dim box = Find(Of TextBox)(fm, name)
+                Assert.Equal(DragDropEffects.Copy, Drop(box, "/data/in.csv"))
+                Assert.Equal("/data/in.csv", box.Text)
+                Assert.Equal(DragDropEffects.None, Drop(box, "/data/a.csv", "/data/b.csv"))
+                Assert.Equal("/data/in.csv", box.Text)
+            Next
         End Using
     End Sub
 
