@@ -17,7 +17,7 @@ Public Class CommonUtil
     dt = dt.Add(ts)
     '1日以上か調べる
     If 1 <= ts.TotalDays Then
-      Return dt.ToString("d 日 HH 時間 mm 分 ss.fff 秒")
+      Return ts.Days.ToString() & dt.ToString(" 日 HH 時間 mm 分 ss.fff 秒")
     End If
     '1時間以上か調べる
     If 1 <= ts.TotalHours Then

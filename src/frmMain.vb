@@ -212,9 +212,7 @@ Public Class frmMain
         Catch ex As Exception
             'この他のエラーが発生した場合は終了エラーメッセージを出下の上、メッセージを更新
             Cursor.Current = System.Windows.Forms.Cursors.Default
-            ' Exception details are added only when the exception has an inner exception;
-            ' otherwise the dialog shows the fixed text alone.
-            MsgBox(String.Format("変換処理で予期しないエラーが発生しました。{0}{1}", vbNewLine, If(ex.InnerException IsNot Nothing, ex.Message, "")), MsgBoxStyle.Critical)
+            MsgBox(String.Format("変換処理で予期しないエラーが発生しました。{0}{1}", vbNewLine, ex.Message), MsgBoxStyle.Critical)
             slbMessage.Text = "変換処理を中止しました。"
 
         End Try

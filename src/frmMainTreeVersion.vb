@@ -285,7 +285,7 @@ Public Class frmMainTreeVersion
             .Add(ts)
 
         If 1 <= ts.TotalDays Then
-            str = dt.ToString("d 日 HH 時間 mm 分 ss.fff 秒")
+            str = ts.Days.ToString() & dt.ToString(" 日 HH 時間 mm 分 ss.fff 秒")
         ElseIf 1 <= ts.TotalHours Then
             str = dt.ToString("H 時間 mm 分 ss.fff 秒")
         ElseIf 1 <= ts.TotalMinutes Then
