@@ -204,8 +204,7 @@ Public Class frmMain
             'このトラップの発生ポイントではログへの記録は不要
             'ログにはすでに記録済み
             Cursor.Current = System.Windows.Forms.Cursors.Default
-            Dim errMessage As String = ex.Message
-            MsgBox(String.Format("{0}{1}詳細についてはログファイルを確認してください。", errMessage, vbNewLine), MsgBoxStyle.Exclamation)
+            MsgBox(String.Format("{0}{1}詳細についてはログファイルを確認してください。", ex.Message, vbNewLine), MsgBoxStyle.Exclamation)
             slbMessage.Text = "変換処理を中止しました。"
 
 

@@ -334,10 +334,5 @@ Public Class frmMainTreeVersion
     End Sub
 
     Private Sub lsvConvPattern_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lsvConvPattern.SelectedIndexChanged
-        Dim selectedConverterIndex As Integer = 0
-
-        If lsvConvPattern.SelectedItems.Count < 1 Then
-        End If
-
     End Sub
 End Class

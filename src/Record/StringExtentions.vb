@@ -104,11 +104,9 @@ Namespace Record
       If s Is Nothing Then
         Return Nothing
       Else
-        StrReverse(s).ToString()
-        LeftB(StrReverse(s).ToString(), len, paddingChar)
         ' The string is reversed, cut from the left and reversed back, so a full-width character
         ' split at the left edge becomes padding.
-        Return StrReverse(LeftB(StrReverse(s).ToString(), len, paddingChar))
+        Return StrReverse(LeftB(StrReverse(s), len, paddingChar))
       End If
     End Function
 
@@ -193,7 +191,7 @@ Namespace Record
           Throw New Exception("金額として認識できない文字が設定されています。")
         End If
         ' The "#,##0" format rounds to a whole number.
-        Dim s3 = "\" & CType(s2d, Decimal).ToString("#,##0")
+        Dim s3 = "\" & s2d.ToString("#,##0")
         ' A result at or over totalWidth is returned without padding and may exceed the width.
         If totalWidth <= LenB(s3) Then
           Return s3

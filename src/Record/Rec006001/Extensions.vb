@@ -90,28 +90,28 @@ Namespace Record.Rec006001
       t.データ区分1 = srcHead.データ区分
       t.種別コード = "91"
       t.コード区分 = "0"
-      t.委託者コード = CType(StringExtentions.PadLeftB(srcHead.委託者コード, 10, "0"c), String)
+      t.委託者コード = StringExtentions.PadLeftB(srcHead.委託者コード, 10, "0"c)
       t.委託者名 = srcHead.委託者名
-      t.引落日 = CType(StringExtentions.PadLeftB(srcHead.引落指定日, 4, "0"c), String)
-      t.取引銀行番号 = CType(StringExtentions.PadLeftB(srcHead.請求元金融機関コード, 4, "0"c), String)
+      t.引落日 = StringExtentions.PadLeftB(srcHead.引落指定日, 4, "0"c)
+      t.取引銀行番号 = StringExtentions.PadLeftB(srcHead.請求元金融機関コード, 4, "0"c)
       t.取引銀行名 = srcHead.請求元カナ金融機関名
-      t.取引支店番号 = CType(StringExtentions.PadLeftB(srcHead.請求元支店コード, 3, "0"c), String)
+      t.取引支店番号 = StringExtentions.PadLeftB(srcHead.請求元支店コード, 3, "0"c)
       t.取引支店名 = srcHead.請求元カナ支店名
       t.預金種目1 = srcHead.請求元入金科目
-      t.口座番号1 = CType(StringExtentions.PadLeftB(srcHead.請求元口座番号, 7, "0"c), String)
+      t.口座番号1 = StringExtentions.PadLeftB(srcHead.請求元口座番号, 7, "0"c)
       t.データ区分2 = src.データ区分
-      t.引落銀行番号 = CType(StringExtentions.PadLeftB(src.請求先金融機関コード, 4, "0"c), String)
+      t.引落銀行番号 = StringExtentions.PadLeftB(src.請求先金融機関コード, 4, "0"c)
       t.引落銀行名 = src.請求先カナ金融機関名
-      t.引落支店番号 = CType(StringExtentions.PadLeftB(src.請求先支店コード, 3, "0"c), String)
+      t.引落支店番号 = StringExtentions.PadLeftB(src.請求先支店コード, 3, "0"c)
       t.引落支店名 = src.請求先カナ支店名
       t.預金種目2 = src.請求先科目
-      t.口座番号2 = CType(StringExtentions.PadLeftB(src.請求先口座番号, 7, "0"c), String)
+      t.口座番号2 = StringExtentions.PadLeftB(src.請求先口座番号, 7, "0"c)
       t.預金者名 = src.預金者名
       ' The amount is zero-filled rather than formatted as currency. For example, "1500" becomes
       ' "0000001500".
-      t.引落金額 = CType(StringExtentions.PadLeftB(src.引落金額, 10, "0"c), String)
+      t.引落金額 = StringExtentions.PadLeftB(src.引落金額, 10, "0"c)
       t.新規コード = src.新規コード
-      t.顧客番号 = CType(StringExtentions.PadLeftB(src.顧客番号, 20, "0"c), String)
+      t.顧客番号 = StringExtentions.PadLeftB(src.顧客番号, 20, "0"c)
       t.振替結果コード = src.振替結果コード
 
     End Sub
