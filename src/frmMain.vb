@@ -180,7 +180,7 @@ Public Class frmMain
         ' ConvException aborts the whole run.
         Try
             '変換関数の呼び出し 
-            Dim lCovErrNum As Integer = converter.Convert(txtConvSrcPath.Text, txtConvDstPath.Text, My.Application.Info.DirectoryPath, My.Application.Info.AssemblyName)
+            Dim errorCount As Integer = converter.Convert(txtConvSrcPath.Text, txtConvDstPath.Text, My.Application.Info.DirectoryPath, My.Application.Info.AssemblyName)
             '時間計測終了
             stpwch.Stop()
 
@@ -189,11 +189,11 @@ Public Class frmMain
             Cursor.Current = System.Windows.Forms.Cursors.Default
 
             '変換済みなメッセージ出力 
-            If 0 < lCovErrNum Then
+            If 0 < errorCount Then
                 '変換済みだが、変換できなかったレコードがある場合、終了メッセージを出しメッセージを更新
-                slbMessage.Text = String.Format("変換エラーレコードあり (エラーレコード数 : {0})", lCovErrNum.ToString("#,##0"))
+                slbMessage.Text = String.Format("変換エラーレコードあり (エラーレコード数 : {0})", errorCount.ToString("#,##0"))
                 ' The "#,##0" format adds thousands separators, so 1234 is shown as 1,234.
-                MsgBox(String.Format("変換できないレコードが {0} 件ありました。{1}ログファイルの内容を確認し、変換元を正しく修正してください。", lCovErrNum.ToString("#,##0"), vbNewLine), MsgBoxStyle.Exclamation)
+                MsgBox(String.Format("変換できないレコードが {0} 件ありました。{1}ログファイルの内容を確認し、変換元を正しく修正してください。", errorCount.ToString("#,##0"), vbNewLine), MsgBoxStyle.Exclamation)
             Else
                 '変換が正常終了した場合、終了メッセージを出しメッセージを更新
                 slbMessage.Text = String.Format("変換処理完了 (処理時間 :  {0})", CommonUtil.GetElapsedString(stpwch.Elapsed))

@@ -26,11 +26,11 @@ Partial Class frmMainTreeVersion
         Dim Label2 As System.Windows.Forms.Label
         Dim Label3 As System.Windows.Forms.Label
         Dim Label4 As System.Windows.Forms.Label
-        Dim trdMain As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode("入出金明細")
-        Dim trdMainChildChild1 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode("その他A-1")
-        Dim trdMainChildChild2 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode("その他A-2")
-        Dim trdMainChild As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode("その他A", New System.Windows.Forms.TreeNode() {trdMainChildChild1, trdMainChildChild2})
-        Dim trdSub0 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode("その他B")
+        Dim trdStatements As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode("入出金明細")
+        Dim trdOtherA1 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode("その他A-1")
+        Dim trdOtherA2 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode("その他A-2")
+        Dim trdOtherA As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode("その他A", New System.Windows.Forms.TreeNode() {trdOtherA1, trdOtherA2})
+        Dim trdOtherB As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode("その他B")
         Me.txtConvSrcPath = New System.Windows.Forms.TextBox()
         Me.btnConvSrcSel = New System.Windows.Forms.Button()
         Me.btnConvDstSel = New System.Windows.Forms.Button()
@@ -218,17 +218,17 @@ Partial Class frmMainTreeVersion
         Me.trvCategory.Location = New System.Drawing.Point(0, 19)
         Me.trvCategory.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.trvCategory.Name = "trvCategory"
-        trdMain.Name = "入出金明細"
-        trdMain.Text = "入出金明細"
-        trdMainChildChild1.Name = "ノード1"
-        trdMainChildChild1.Text = "その他A-1"
-        trdMainChildChild2.Name = "ノード3"
-        trdMainChildChild2.Text = "その他A-2"
-        trdMainChild.Name = ""
-        trdMainChild.Text = "その他A"
-        trdSub0.Name = "ノード0"
-        trdSub0.Text = "その他B"
-        Me.trvCategory.Nodes.AddRange(New System.Windows.Forms.TreeNode() {trdMain, trdMainChild, trdSub0})
+        trdStatements.Name = "入出金明細"
+        trdStatements.Text = "入出金明細"
+        trdOtherA1.Name = "ノード1"
+        trdOtherA1.Text = "その他A-1"
+        trdOtherA2.Name = "ノード3"
+        trdOtherA2.Text = "その他A-2"
+        trdOtherA.Name = ""
+        trdOtherA.Text = "その他A"
+        trdOtherB.Name = "ノード0"
+        trdOtherB.Text = "その他B"
+        Me.trvCategory.Nodes.AddRange(New System.Windows.Forms.TreeNode() {trdStatements, trdOtherA, trdOtherB})
         Me.trvCategory.Size = New System.Drawing.Size(141, 164)
         Me.trvCategory.TabIndex = 1
         '

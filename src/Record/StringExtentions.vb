@@ -184,19 +184,19 @@ Namespace Record
       Else
         ' Existing commas and backslashes are stripped before parsing, so already formatted input
         ' is accepted.
-        Dim s2 = s.Replace(",", "").Replace("\", "")
-        Dim s2d As Decimal = 0
+        Dim plain = s.Replace(",", "").Replace("\", "")
+        Dim amount As Decimal = 0
         ' Non-numeric text throws instead of passing through unchanged.
-        If Not Decimal.TryParse(s2, s2d) Then
+        If Not Decimal.TryParse(plain, amount) Then
           Throw New Exception("金額として認識できない文字が設定されています。")
         End If
         ' The "#,##0" format rounds to a whole number.
-        Dim s3 = "\" & s2d.ToString("#,##0")
+        Dim yen = "\" & amount.ToString("#,##0")
         ' A result at or over totalWidth is returned without padding and may exceed the width.
-        If totalWidth <= LenB(s3) Then
-          Return s3
+        If totalWidth <= LenB(yen) Then
+          Return yen
         Else
-          Return PadLeftB(s3, totalWidth)
+          Return PadLeftB(yen, totalWidth)
         End If
       End If
     End Function

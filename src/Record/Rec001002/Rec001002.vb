@@ -74,20 +74,20 @@ Module Extensions
             itemName = "作成日"
             t.作成日 = createDate.ToString("yyyyMMdd")
             '' 情報分割 (例)NAME" 普通預金　123456"
-            Dim tKz() As String = src.照会口座.Split(" "c)
+            Dim accountParts() As String = src.照会口座.Split(" "c)
             '' 店舗名
             itemName = "店舗名"
             ' 照会口座 is split on half-width spaces. For example, "本店(001) 普通 1234567" gives 店舗名
             ' "本店", 科目名 "普通預金" and 口座番号 "1234567", padded to 60, 20 and 10. Consecutive spaces
             ' give empty parts and shift the later ones.
-            If 1 <= tKz.Length Then
+            If 1 <= accountParts.Length Then
                 ' Full-width brackets are turned into half-width first, so either form ends the
                 ' branch name.
-                tKz(0) = tKz(0).Replace("（", "(")
-                If 0 <= tKz(0).IndexOf("(") Then
-                    t.店舗名 = Microsoft.VisualBasic.Left(tKz(0), tKz(0).IndexOf("("))
+                accountParts(0) = accountParts(0).Replace("（", "(")
+                If 0 <= accountParts(0).IndexOf("(") Then
+                    t.店舗名 = Microsoft.VisualBasic.Left(accountParts(0), accountParts(0).IndexOf("("))
                 Else
-                    t.店舗名 = tKz(0)
+                    t.店舗名 = accountParts(0)
                 End If
                 t.店舗名 = t.店舗名.PadRightB(60)
             Else
@@ -95,15 +95,15 @@ Module Extensions
             End If
             '' 科目名
             itemName = "科目名"
-            If 2 <= tKz.Length Then
-                t.科目名 = String.Format("{0}預金", tKz(1)).PadRightB(20)
+            If 2 <= accountParts.Length Then
+                t.科目名 = String.Format("{0}預金", accountParts(1)).PadRightB(20)
             Else
                 t.科目名 = StrDup(20, " "c)
             End If
             '' 口座番号
             itemName = "口座番号"
-            If 3 <= tKz.Length Then
-                t.口座番号 = tKz(2).PadRightB(10)
+            If 3 <= accountParts.Length Then
+                t.口座番号 = accountParts(2).PadRightB(10)
             Else
                 t.口座番号 = StrDup(10, " "c)
             End If
